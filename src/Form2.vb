@@ -147,6 +147,7 @@ Public Class Form2
             lvi = Sites_Lst.Items(Sites_Lst.SelectedIndices(0))
             CurrSite.SiteName = lvi.Text
             CurrSite.UserID = lvi.SubItems(1).Text
+            CurrSite.URL = lvi.SubItems(2).Text
             Me.Text = "CAT Site: " & Globals.CurrSite.SiteName & "," & Globals.CurrSite.UserID
             CurrSite.SD = GetSD(Globals.CurrSite.SiteName, Globals.CurrSite.UserID)
         Catch ex As Exception

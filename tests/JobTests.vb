@@ -69,4 +69,15 @@ Public Class JobTests
                 Assert.NotEqual("", sites.TimeDate_Lbl.Text)
             End Sub)
     End Sub
+
+    <Fact>
+    Sub Update_ReplacesTheSelectedSiteAndKeepsItsUrl()
+        Run(Sub()
+                Dim sites As Form2 = OpenSites()
+                SaveSite(sites.MenuItem3, "bank", "alice", "https://bank.example", "abcdefgh12")
+                Assert.Empty(SaveSite(sites.MenuItem4, Nothing, "alice2", Nothing, Nothing))
+                Dim row As DataRow = SitesFile().Rows.Cast(Of DataRow).Single()
+                Assert.Equal({"bank", "alice2", "https://bank.example"}, {row("WebSiteTitle"), row("UserID"), row("URL")})
+            End Sub)
+    End Sub
 End Class
