@@ -58,8 +58,10 @@ Module UI
         Dim tm As New Windows.Forms.Timer With {.Interval = 100}
         AddHandler tm.Tick, Sub()
                                 Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-                                If box Is Nothing OrElse texts.Count >= buttons.Length Then Exit Sub
+                                If box Is Nothing Then Exit Sub
                                 texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                                ' A box beyond those expected is closed, and its text fails the test.
+                                If texts.Count > buttons.Length Then box.Close() : Exit Sub
                                 box.Controls.OfType(Of Button).First(Function(b) b.Text = buttons(texts.Count - 1)).PerformClick()
                             End Sub
         tm.Start()
@@ -91,6 +93,13 @@ Module UI
         If sd IsNot Nothing Then f.SD_Txt.Text = sd
         f.RSD_Txt.Text = If(retype, If(sd, f.RSD_Txt.Text))
         Return Answer(Sub() f.MenuItem1.PerformClick(), "OK")
+    End Function
+
+    ''' <summary>The site list after first use, with the site bank added and selected.</summary>
+    Function OpenSitesWithBank() As Form2
+        Dim sites As Form2 = OpenSites()
+        SaveSite(sites.MenuItem3, "bank", "alice", "https://bank.example", "abcdefgh12")
+        Return sites
     End Function
 
     Function SitesFile() As DataTable
