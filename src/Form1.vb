@@ -32,7 +32,7 @@ Public Class Form1
         If PW_Txt.Text.Length = 0 Then
             MsgBox("Please enter a valid Password")
             Exit Sub
-        ElseIf PW_Txt.Text.Length = 0 And savedPW.Length = 0 Then
+        ElseIf RPW_Txt.Text.Length = 0 And savedPW.Length = 0 Then
             MsgBox("Please retype a valid Password")
             Exit Sub
         ElseIf PersonalMess_Txt.Text.Length = 0 And savedPW.Length = 0 And PWMode Then
@@ -67,6 +67,7 @@ Public Class Form1
                 s = "" & CStr(l.ToString.Length) & l.ToString() & Encrypt(s)
                 drc.Item("CurrPW") = s
                 dt.Rows.Add(drc)
+                savedPW = s
                 Try
                     dataSet.WriteXml(myXMLfile)
                 Catch ex As Exception

@@ -32,6 +32,9 @@ Public Class JobTests
         Run(Sub()
                 Dim sites As Form2 = OpenSites()
                 Assert.True(sites.Visible)
+                ' A second Enter on the password form, still open, logs in with what was just set.
+                Assert.Empty(Answer(Sub() Forms.Form1.MenuItem1.PerformClick()))
+                Assert.True(sites.Visible)
                 Dim ds As New DataSet
                 ds.ReadXml(PasswordFile)
                 Dim saved As String = ds.Tables("System").Rows(0)("CurrPW")
