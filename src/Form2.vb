@@ -43,8 +43,9 @@ Public Class Form2
                 refershsitesLst()
 
             Catch ex As Exception
-                ' An unreadable file is treated like a missing one and an empty SitesTable is
-                ' created.
+                ' An unreadable file is treated like a missing one: what was read is dropped and
+                ' an empty SitesTable is created.
+                dataSet.Reset()
                 CreateListSitesTable()
             End Try
 
@@ -81,7 +82,7 @@ Public Class Form2
             End Try
         End Try
 
-        ' Without a decrypted seed, no code is made and the last shown code stays on screen.
+        ' Without a decrypted seed, no code is made; selecting the site has cleared the last one.
         If CurrSite.SD.Length > 0 Then
             Try
                 mOTP.Make(CurrSite.SD)
@@ -106,7 +107,7 @@ Public Class Form2
         Dim lvi As ListViewItem
         For Each xrow In dataSet.Tables("SitesTable").Rows
             lvi = New ListViewItem
-            lvi.Text = xrow.Item("WebSiteTitle")
+            lvi.Text = xrow.Item("WebSiteTitle").ToString
             lvi.ImageIndex = 1
             lvi.SubItems.Add(xrow.Item("UserID").ToString)
             lvi.SubItems.Add(xrow.Item("URL").ToString)
@@ -119,7 +120,8 @@ Public Class Form2
             End If
 
             Sites_Lst.Items.Add(lvi)
-            Sites_Lst.Items(Sites_Lst.Items.Count - 1).Selected = True
+            ' Only the current site's row stays selected.
+            Sites_Lst.Items(Sites_Lst.Items.Count - 1).Selected = lvi.Selected
 
         Next
         ' Every refresh writes the whole data set back to the XML file. Added or removed rows
@@ -144,6 +146,7 @@ Public Class Form2
         Dim lvi As New ListViewItem
         If Sites_Lst.SelectedIndices.Count = 0 Then Exit Sub
         Try
+            ClearValues()
             lvi = Sites_Lst.Items(Sites_Lst.SelectedIndices(0))
             CurrSite.SiteName = lvi.Text
             CurrSite.UserID = lvi.SubItems(1).Text

@@ -45,6 +45,7 @@ Module Globals
             ' so a failed save is silent.
             swPath = Registry.LocalMachine.CreateSubKey("Software\SyvaVex\Settings")
             swPath.SetValue(SKey, Value)
+            swPath.Close()
 
         Catch Err As Exception
 
@@ -60,7 +61,8 @@ Module Globals
             Dim swPath As RegistryKey
 
             swPath = Registry.LocalMachine.CreateSubKey("Software\SyvaVex\Settings")
-            GetKey = swPath.GetValue(SKey)
+            GetKey = swPath.GetValue(SKey, DefVal)
+            swPath.Close()
 
         Catch Err As Exception
 

@@ -130,6 +130,28 @@ Public Class JobTests
                 Dim second As Integer = Now.Second
                 Assert.Contains(sites.PBar.Value, {second, (second + 59) Mod 60})
                 Assert.NotEqual("", sites.TimeDate_Lbl.Text)
+                ' A new site becomes the current one; one sealed with another password shows no code.
+                Globals.currPW = "SECRET2"
+                SaveSite(sites.MenuItem3, "shop", "bob", "", "qwertyui")
+                Globals.currPW = "SECRET1"
+                Assert.Equal("CAT Site: shop,bob", sites.Text)
+                sites.Sites_Lst.Items(1).Selected = False
+                sites.Sites_Lst.Items(0).Selected = True
+                Assert.True(WaitFor(Function() sites.OTP_Txt.Text <> ""))
+                sites.Sites_Lst.Items(0).Selected = False
+                sites.Sites_Lst.Items(1).Selected = True
+                Assert.False(WaitFor(Function() sites.OTP_Txt.Text <> ""))
+            End Sub)
+        ' A row without a title is listed beside the others.
+        Run(Sub()
+                File.WriteAllText(Path.Combine(Globals.GetPath(), "MyDSSites.xml"), "<MySites><SitesTable><WebSiteTitle>bank</WebSiteTitle><UserID>alice</UserID><URL /><SD /></SitesTable>" &
+                                  "<SitesTable><UserID>bob</UserID><URL /><SD /></SitesTable></MySites>")
+                Assert.Equal({"bank", ""}, OpenSites().Sites_Lst.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                ' A file that cannot be listed, here for want of a URL, is taken as none.
+                File.WriteAllText(Path.Combine(Globals.GetPath(), "MyDSSites.xml"), "<MySites><SitesTable><WebSiteTitle>bank</WebSiteTitle><UserID>alice</UserID><SD /></SitesTable></MySites>")
+                Dim again As New Form2
+                again.Show()
+                Assert.Empty(again.Sites_Lst.Items)
             End Sub)
     End Sub
 
@@ -198,14 +220,21 @@ Public Class JobTests
     Sub SelectedSite_IsKeptInTheRegistryAndReadBack()
         Run(Sub()
                 Dim sites As Form2 = OpenSitesWithBank()
+                SaveSite(sites.MenuItem3, "shop", "bob", "", "qwertyui")
                 Dim keys As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\SyvaVex\Settings")
-                Assert.Equal({"bank", "alice"}, {keys.GetValue("currSite"), keys.GetValue("currUID")})
-                ' With no row left to select, only the keys can set the current site.
-                Answer(Sub() sites.MenuItem5.PerformClick(), "Yes")
+                Assert.Equal({"shop", "bob"}, {keys.GetValue("currSite"), keys.GetValue("currUID")})
                 Globals.CurrSite.ResetSite()
                 Dim again As New Form2
                 again.Show()
-                Assert.Equal({"bank", "alice"}, {Globals.CurrSite.SiteName, Globals.CurrSite.UserID})
+                Assert.Equal({"shop", "bob"}, {Globals.CurrSite.SiteName, Globals.CurrSite.UserID})
+                Assert.Equal("shop", again.Sites_Lst.SelectedItems.Cast(Of ListViewItem).Single().Text)
+                ' With no keys saved, no site is current and Update opens empty.
+                Registry.LocalMachine.DeleteSubKeyTree("Software\SyvaVex")
+                Dim fresh As New Form2
+                fresh.Show()
+                Assert.Empty(fresh.Sites_Lst.SelectedItems)
+                fresh.MenuItem4.PerformClick()
+                Assert.Equal("", Application.OpenForms.OfType(Of Form3).Last().WebSite_Txt.Text)
             End Sub)
     End Sub
 
