@@ -12,7 +12,7 @@ Public Class clsCryptoClass
 
 			Dim objEncryptor As ICryptoTransform = objDESprovider.CreateEncryptor()
 
-			Dim buffer As Byte() = Encoding.ASCII.GetBytes(sIn)
+			Dim buffer As Byte() = Encoding.UTF8.GetBytes(sIn)
 
 			Dim sEncrypted = _
 				Convert.ToBase64String(objEncryptor.TransformFinalBlock(buffer, _
@@ -39,8 +39,8 @@ Public Class clsCryptoClass
 			Dim buffer As Byte() = Convert.FromBase64String(sOut)
 
 			Dim sPlainText = _
-				Encoding.ASCII.GetString(objDecryptor.TransformFinalBlock(buffer, _
-				 0, buffer.Length), 0, DLen)
+				Encoding.UTF8.GetString(objDecryptor.TransformFinalBlock(buffer, _
+				 0, buffer.Length)).Substring(0, DLen)
 			Return sPlainText
 
 		Catch ex As Exception

@@ -13,6 +13,7 @@ Public Class RuleTests
                 Globals.currPW = "SECRET1"
                 Assert.Equal("ABCDEFGH", Globals.Decrypt(sealed, 8))
                 Assert.False(Globals.DecErr)
+                Assert.Equal("CAFÉ CRÈME", Globals.Decrypt(Globals.Encrypt("CAFÉ CRÈME"), 10))
             End Sub)
     End Sub
 
