@@ -119,15 +119,10 @@ Module Globals
             Next
 
 
-            Dim randomBytes As Byte() = New Byte(3) {}
-
             Dim rng As New System.Security.Cryptography.RNGCryptoServiceProvider()
-            rng.GetBytes(randomBytes)
 
-            ' Masking the top bit keeps the seed between 0 and 2^31-1, so it is never negative.
-            Dim seed As Integer = ((randomBytes(0) And &H7F) << 24) Or (CInt(randomBytes(1)) << 16) Or (CInt(randomBytes(2)) << 8) Or randomBytes(3)
-
-            Dim random As New System.Random(seed)
+            ' Every draw comes from the cryptographic generator, so no seed can reproduce it.
+            Dim random As New CryptoRandom(rng)
 
             Dim password As Char() = Nothing
             If minLength < maxLength Then
@@ -152,7 +147,7 @@ Module Globals
                 If lastLeftGroupsOrderIdx = 0 Then
                     nextLeftGroupsOrderIdx = 0
                 Else
-                    nextLeftGroupsOrderIdx = random.[Next](0, lastLeftGroupsOrderIdx)
+                    nextLeftGroupsOrderIdx = random.[Next](0, lastLeftGroupsOrderIdx + 1)
                 End If
 
                 nextGroupIdx = leftGroupsOrder(nextLeftGroupsOrderIdx)
@@ -200,6 +195,24 @@ Module Globals
 
             Return New [String](password)
         End Function
+
+        ''' <summary>
+        ''' A Random whose samples, and so its Next, come from a cryptographic generator.
+        ''' </summary>
+        Private Class CryptoRandom
+            Inherits System.Random
+            Private ReadOnly rng As System.Security.Cryptography.RandomNumberGenerator
+
+            Sub New(ByVal rng As System.Security.Cryptography.RandomNumberGenerator)
+                Me.rng = rng
+            End Sub
+
+            Protected Overrides Function Sample() As Double
+                Dim bytes As Byte() = New Byte(3) {}
+                rng.GetBytes(bytes)
+                Return BitConverter.ToUInt32(bytes, 0) / 4294967296.0
+            End Function
+        End Class
     End Class
 
 End Module
