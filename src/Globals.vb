@@ -12,20 +12,11 @@ Module Globals
     Public SDLen As Integer = 8
 
     Public Function Encrypt(ByVal SD As String) As String
-
-        Dim ret As String
-        Dim tr3 As New clsCryptoClass
-        ret = tr3.EncryptTripleDES(SD)
-        Return ret
+        Return New clsCryptoClass().EncryptTripleDES(SD)
     End Function
 
     Public Function Decrypt(ByVal SD As String, ByVal DLen As Integer) As String
-        Dim ret As String
-
-        Dim tr3 As New clsCryptoClass
-        ret = tr3.DecryptTripleDES(SD, DLen)
-
-        Return ret
+        Return New clsCryptoClass().DecryptTripleDES(SD, DLen)
     End Function
 
 #End Region
@@ -147,7 +138,7 @@ Module Globals
                 If lastLeftGroupsOrderIdx = 0 Then
                     nextLeftGroupsOrderIdx = 0
                 Else
-                    nextLeftGroupsOrderIdx = random.[Next](0, lastLeftGroupsOrderIdx + 1)
+                    nextLeftGroupsOrderIdx = random.Next(0, lastLeftGroupsOrderIdx + 1)
                 End If
 
                 nextGroupIdx = leftGroupsOrder(nextLeftGroupsOrderIdx)
