@@ -149,7 +149,7 @@ Module Globals
                 If lastCharIdx = 0 Then
                     nextCharIdx = 0
                 Else
-                    nextCharIdx = random.[Next](0, lastCharIdx + 1)
+                    nextCharIdx = random.Next(0, lastCharIdx + 1)
                 End If
 
 
@@ -184,7 +184,7 @@ Module Globals
             Next
 
 
-            Return New [String](password)
+            Return New String(password)
         End Function
 
         ''' <summary>
