@@ -64,7 +64,7 @@ Public Class Form1
                 l = s.Length()
                 ' Stored as: digit count of the length, the length, then ciphertext. A 17-char
                 ' message gives "2" & "17" & Encrypt(s).
-                s = "" & CStr(l.ToString.Length) & l.ToString() & Encrypt(s)
+                s = l.ToString.Length & l.ToString() & Encrypt(s)
                 drc.Item("CurrPW") = s
                 dt.Rows.Add(drc)
                 savedPW = s

@@ -143,7 +143,7 @@ Public Class Form2
 
 
     Private Sub Sites_Lst_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Sites_Lst.SelectedIndexChanged
-        Dim lvi As New ListViewItem
+        Dim lvi As ListViewItem
         If Sites_Lst.SelectedIndices.Count = 0 Then Exit Sub
         Try
             ClearValues()
@@ -161,9 +161,8 @@ Public Class Form2
 
         For Each row As DataRow In dataSet.Tables("SitesTable").Rows
             If row("UserID").ToString = UID And row("WebSiteTitle").ToString = WS Then
-                Dim x As String = row("SD")
                 ' Seeds are stored encrypted and decrypted only here, on selection.
-                GetSD = Globals.Decrypt(x, SDLen)
+                GetSD = Globals.Decrypt(row("SD"), SDLen)
                 Exit Function
             End If
         Next

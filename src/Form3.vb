@@ -48,7 +48,6 @@ Public Class Form3
     Private Sub Form3_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ClearFlds()
         If thisSite.SiteName.Length > 0 Then
-            Dim lst As New ListViewItem()
             WebSite_Txt.Text = thisSite.SiteName
             UserID_Txt.Text = thisSite.UserID
             URL_Txt.Text = thisSite.URL
