@@ -40,7 +40,7 @@ Public Class Form2
                 ' can reselect that entry.
                 CurrSite.SiteName = GetKey("currSite", "")
                 CurrSite.UserID = GetKey("currUID", "")
-                refershsitesLst()
+                RefreshSitesLst()
 
             Catch ex As Exception
                 ' An unreadable file is treated like a missing one: what was read is dropped and
@@ -97,7 +97,7 @@ Public Class Form2
     End Sub
 
 
-    Public Sub refershsitesLst()
+    Public Sub RefreshSitesLst()
         Sites_Lst.Clear()
         Sites_Lst.Columns.Clear()
         Sites_Lst.Columns.Add("Site", 70, HorizontalAlignment.Left)
@@ -223,7 +223,7 @@ Public Class Form2
             RemoveSSite(Globals.CurrSite.SiteName, Globals.CurrSite.UserID)
             ClearValues()
             If Sites_Lst.Items.Count > 0 Then Sites_Lst.Items(0).Selected = True
-            refershsitesLst()
+            RefreshSitesLst()
         End If
     End Sub
 

@@ -28,7 +28,7 @@ Public Class Form3
 
         Form2.AddRow2Table(Trim(URL_Txt.Text), edSD)
         Form2.Text = "CAT Site: " + CurrSite.SiteName + "," + CurrSite.UserID
-        Form2.refershsitesLst()
+        Form2.RefreshSitesLst()
     End Sub
     Public Sub SetTitle(ByVal ttl As String)
         Me.Text = ttl
