@@ -200,7 +200,6 @@ Public Class Form2
         CanClose = False
         f = New Form3(x)
         f.Show()
-        f.SetTitle("Update Site Details")
         f.ClearFlds()
     End Sub
 
@@ -210,6 +209,7 @@ Public Class Form2
         CanClose = False
         x = New Form3(Globals.CurrSite)
         x.Show()
+        x.SetTitle("Update Site Details")
     End Sub
 
     Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click

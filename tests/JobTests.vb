@@ -235,6 +235,7 @@ Public Class JobTests
                 Assert.Empty(fresh.Sites_Lst.SelectedItems)
                 fresh.MenuItem4.PerformClick()
                 Assert.Equal("", Application.OpenForms.OfType(Of Form3).Last().WebSite_Txt.Text)
+                Assert.Equal("Update Site Details", Application.OpenForms.OfType(Of Form3).Last().Text)
             End Sub)
     End Sub
 
